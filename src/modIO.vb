@@ -124,6 +124,8 @@ ErrHandler:
         ' Writes UTF-16 with a byte order mark and overwrites any existing file. WriteLine ends
         ' the text with one more CRLF, which the readers skip as an empty line.
         Dim objWriter As New System.IO.StreamWriter(sFileName, False, System.Text.Encoding.Unicode)
+        ' The readers split on vbCrLf, so the last line ends with it on every system.
+        objWriter.NewLine = vbCrLf
         objWriter.WriteLine(vVar)
         objWriter.Close()
         UnicodeFileWrite = 1
@@ -354,6 +356,8 @@ ErrHandler:
                 data(n).Rz = Val(.Range("P" & (n + 5)).Value)
                 n = n + 1
             Loop
+            ' Fewer than three points make no vertical curve; the caller reports it.
+            If n = 0 Then Return 0
             tempStr = "RoadworksFile2.0-ZM" & vbCrLf
             For i = 0 To UBound(data)
                 tempStr = tempStr & CStr(data(i).BpdzhAstr) & "," & CStr(data(i).BpdgcA) & "," & CStr(data(i).BpdzhBstr) & "," & CStr(data(i).BpdgcB) &

@@ -82,7 +82,12 @@ Module modPublic
     ''' <summary>Opens the default browser at a page of the product's site: help, index, selveria or qqgroup.</summary>
     Public Sub GoWeb(ByVal page As String)
         Try
-            Process.Start(WebSite & page & ".html")
+            ' Mono cannot hand a URL to the shell; xdg-open is the desktop's default opener there.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", WebSite & page & ".html")
+            Else
+                Process.Start(WebSite & page & ".html")
+            End If
         Catch ex As Exception
             MsgBox("无法打开浏览器：" & WebSite & page & ".html", , "提示")
         End Try
