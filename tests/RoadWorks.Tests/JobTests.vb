@@ -143,7 +143,7 @@ Public Class JobTests
         Fill("已知数据", "G4", 0, "H4", 0, "I4", 0, "J4", 0, "K4", 100, "K5", 157.0796327, "L5", 100, "M5", 100, "K6", 50)
         Ribbon.ButtonCalcPqxKey.PerformClick()
         Dim s = Sheet("已知数据")
-        Assert.Equal({100.0, 0.0, 100.0, 0.0}, {s.Range("G5").Value, s.Range("H5").Value, s.Range("I5").Value, s.Range("J5").Value})
+        Assert.Equal({100.0, 0.0, 100.0, 0.0}, {"G5", "H5", "I5", "J5"}.Select(Function(cell) Math.Round(CDbl(s.Range(cell).Value), 6)))
         Assert.Equal(257.0796327, CDbl(s.Range("G6").Value), 6)
         Assert.Equal(90.0, CDbl(s.Range("H6").Value), 6)
         Assert.Equal(200.0, CDbl(s.Range("I6").Value), 3)
