@@ -11,7 +11,7 @@ Module Program
         Application.EnableVisualStyles()
         Dim addIn As New RoadWorks.ThisAddIn(New Microsoft.Office.Interop.Excel.Application)
         addIn.OnStartup()
-        Dim window As New Form With {.Text = "Excel - RoadWorks", .Width = 1100, .Height = 260}
+        Dim window As New Form With {.Text = "Excel - RoadWorks", .Width = 1000, .Height = 420}
         Dim tabs As New TabControl With {.Dock = DockStyle.Fill}
         For Each ribbon In addIn.CreateRibbonObjects()
             ribbon.OnLoad()
@@ -53,6 +53,7 @@ Module Program
             AddHandler button.Click, Sub() Act(AddressOf split.PerformClick)
             Dim arrow As New Button With {.Text = "▼", .Width = 24}
             AddHandler arrow.Click, Sub() menu.Show(arrow, 0, arrow.Height)
+            AddHandler button.EnabledChanged, Sub() arrow.Enabled = button.Enabled
             Dim panel As New FlowLayoutPanel With {.AutoSize = True, .Margin = Padding.Empty}
             panel.Controls.AddRange({button, arrow})
             Shown.Add(New KeyValuePair(Of Control, RibbonControl)(button, item))

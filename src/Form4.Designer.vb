@@ -177,7 +177,7 @@ Partial Class Form4
         Me.LabelInaMin.Name = "LabelInaMin"
         Me.LabelInaMin.Size = New System.Drawing.Size(115, 17)
         Me.LabelInaMin.TabIndex = 13
-        Me.LabelInaMin.Text = "中桩高差最小(mm)"
+        Me.LabelInaMin.Text = "高程偏差最小(mm)"
         '
         'TextInaMin
         '
@@ -193,7 +193,7 @@ Partial Class Form4
         Me.LabelInaMax.Name = "LabelInaMax"
         Me.LabelInaMax.Size = New System.Drawing.Size(115, 17)
         Me.LabelInaMax.TabIndex = 15
-        Me.LabelInaMax.Text = "中桩高差最大(mm)"
+        Me.LabelInaMax.Text = "高程偏差最大(mm)"
         '
         'TextInaMax
         '
