@@ -434,18 +434,19 @@ Namespace Microsoft.Office.Interop.Excel
         ''' "[h]°mm′ss.00″"; other formats go to VB's Format.</summary>
         Public Function Text(Arg1 As Object, Arg2 As String) As String
             Dim format = Arg2
-            Dim secondsAt = format.IndexOf("ss", StringComparison.OrdinalIgnoreCase)
             If Not format.Contains("[h]") Then Return Microsoft.VisualBasic.Format(Arg1, format)
             Dim decimals = 0
+            Dim secondsAt = format.IndexOf("ss.", StringComparison.Ordinal)
             If secondsAt >= 0 Then decimals = format.Skip(secondsAt + 3).TakeWhile(Function(ch) ch = "0"c).Count()
-            If secondsAt < 0 OrElse format.Length <= secondsAt + 2 OrElse format(secondsAt + 2) <> "."c Then decimals = 0
+            Dim secondsFormat = "ss" & If(decimals = 0, "", "." & New String("0"c, decimals))
+            ' Rounded to the seconds shown first, so that 59.999 carries into the minutes.
             Dim total = Math.Round(CDbl(Arg1) * 86400, decimals, MidpointRounding.AwayFromZero)
             Dim hours = Math.Floor(total / 3600)
             Dim minutes = Math.Floor((total - hours * 3600) / 60)
             Dim seconds = total - hours * 3600 - minutes * 60
-            Dim secondsText = seconds.ToString(If(decimals = 0, "00", "00." & New String("0"c, decimals)), CultureInfo.InvariantCulture)
-            Dim result = format.Replace("[h]", hours.ToString("0", CultureInfo.InvariantCulture)).Replace("mm", minutes.ToString("00", CultureInfo.InvariantCulture))
-            Return result.Replace(If(decimals = 0, "ss", "ss." & New String("0"c, decimals)), secondsText)
+            Return format.Replace("[h]", hours.ToString("0", CultureInfo.InvariantCulture)) _
+                .Replace("mm", minutes.ToString("00", CultureInfo.InvariantCulture)) _
+                .Replace(secondsFormat, seconds.ToString("00" & secondsFormat.Substring(2), CultureInfo.InvariantCulture))
         End Function
     End Class
 

@@ -54,7 +54,7 @@ Public Class JobTests
     <Fact>
     Public Sub ComputingRecordsFillsTheLevellingAndSettingOutSheets()
         OpenTemplate()
-        Fill("数据输入", "E5", "BM1", "E6", 10, "F5", "BM2", "F6", 10.2, "A6", "K1", "B4", 1000, "B5", 2000, "B6", 10, "C6", "K2", "D4", 1100, "D5", 2000, "D6", 11)
+        Fill("数据输入", "E5", "BM1", "E6", 10, "F5", "BM2", "F6", 10.2, "A6", "K1", "B4", 1000, "B5", 2000, "B6", 10, "C6", "K2", "D4", 1100, "D5", 2100, "D6", 11)
         For i = 0 To 12
             Fill("数据输入", "A" & i + 8, CStr(i * 10), "B" & i + 8, "-2", "C" & i + 8, 1010 + i, "D" & i + 8, 2005, "E" & i + 8, 10.5)
         Next
@@ -68,8 +68,8 @@ Public Class JobTests
         Assert.Equal("BM1", level.Range("A5").Value)
         Assert.Equal("左2米", level.Range("I6").Value)
         Assert.Equal(10.2, level.Range("G" & level.Range("A1048576").End(Microsoft.Office.Interop.Excel.XlDirection.xlUp).Row).Value)
-        Assert.Equal("S = 100  米", Sheet("放线记录表").Range("N3").Value)
-        Assert.Equal("ɑ = 0°00′00.00″", Sheet("放线记录表").Range("N4").Value)
+        Assert.Equal("S = 141.421  米", Sheet("放线记录表").Range("N3").Value)
+        Assert.Equal("ɑ = 45°00′00.00″", Sheet("放线记录表").Range("N4").Value)
         Assert.Equal(1022.0, Sheet("平面位置检测表").Range("C20").Value)
     End Sub
 
