@@ -152,6 +152,10 @@ Namespace Microsoft.Office.Interop.Excel
     Friend Class CellData
         Public Value As Object
         Public Comment As String
+
+        Public Function Clone() As CellData
+            Return CType(MemberwiseClone(), CellData)
+        End Function
     End Class
 
     ''' <summary>Copied cells: offsets from the block's top-left corner, and its size.</summary>
@@ -176,13 +180,21 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Friend Shared Function Key(row As Integer, column As Integer) As Long
-            Return CLng(row) * ColumnCount + column
+            Return CLng(row) * (ColumnCount + 1) + column
+        End Function
+
+        Friend Shared Function RowOf(key As Long) As Integer
+            Return CInt(key \ (ColumnCount + 1))
+        End Function
+
+        Friend Shared Function ColumnOf(key As Long) As Integer
+            Return CInt(key Mod (ColumnCount + 1))
         End Function
 
         Friend Function CopyTo(book As Workbook) As Worksheet
             Dim copy As New Worksheet(book, Name)
             For Each pair In Data
-                copy.Data(pair.Key) = New CellData With {.Value = pair.Value.Value, .Comment = pair.Value.Comment}
+                copy.Data(pair.Key) = pair.Value.Clone()
             Next
             copy.HiddenRows.UnionWith(HiddenRows)
             Return copy
@@ -284,7 +296,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         ''' <summary>Cells of this range that hold something (the sheet is sparse).</summary>
         Private Function UsedKeys() As List(Of Long)
-            Return Sheet.Data.Keys.Where(Function(k) Contains(CInt(k \ Worksheet.ColumnCount), CInt(k Mod Worksheet.ColumnCount))).ToList()
+            Return Sheet.Data.Keys.Where(Function(k) Contains(Worksheet.RowOf(k), Worksheet.ColumnOf(k))).ToList()
         End Function
 
         Private Function Contains(row As Integer, column As Integer) As Boolean
@@ -376,8 +388,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub Copy()
             Dim block As New CellBlock With {.Rows = R2 - R1 + 1, .Columns = C2 - C1 + 1}
             For Each k In UsedKeys()
-                Dim data = Sheet.Data(k)
-                block.Cells(Worksheet.Key(CInt(k \ Worksheet.ColumnCount) - R1, CInt(k Mod Worksheet.ColumnCount) - C1)) = New CellData With {.Value = data.Value, .Comment = data.Comment}
+                block.Cells(Worksheet.Key(Worksheet.RowOf(k) - R1, Worksheet.ColumnOf(k) - C1)) = Sheet.Data(k).Clone()
             Next
             Sheet.Book.App.Clipboard = block
         End Sub
@@ -395,7 +406,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim target As New Range(Sheet, R1, C1, R1 + rows - 1, C1 + columns - 1)
             If valuesOnly Then target.ClearContents() Else target.UsedKeys().ForEach(Sub(k) Sheet.Data.Remove(k))
             For Each pair In block.Cells
-                Dim r0 = CInt(pair.Key \ Worksheet.ColumnCount), c0 = CInt(pair.Key Mod Worksheet.ColumnCount)
+                Dim r0 = Worksheet.RowOf(pair.Key), c0 = Worksheet.ColumnOf(pair.Key)
                 For r = r0 To rows - 1 Step block.Rows
                     For c = c0 To columns - 1 Step block.Columns
                         Dim k = Worksheet.Key(R1 + r, C1 + c)
@@ -422,7 +433,7 @@ Namespace Microsoft.Office.Interop.Excel
                     row -= 1
                 Loop
             Else
-                Dim above = Sheet.Data.Where(Function(p) p.Value.Value IsNot Nothing AndAlso p.Key Mod Worksheet.ColumnCount = C1 AndAlso p.Key \ Worksheet.ColumnCount < row).Select(Function(p) CInt(p.Key \ Worksheet.ColumnCount))
+                Dim above = Sheet.Data.Where(Function(p) p.Value.Value IsNot Nothing AndAlso Worksheet.ColumnOf(p.Key) = C1 AndAlso Worksheet.RowOf(p.Key) < row).Select(Function(p) Worksheet.RowOf(p.Key))
                 row = If(above.Any(), above.Max(), 1)
             End If
             Return New Range(Sheet, row, C1, row, C1)
@@ -490,12 +501,12 @@ Namespace Microsoft.Office.Interop.Excel
             Dim root As New XElement(ss + "Workbook", New XAttribute("xmlns", ss.NamespaceName), New XAttribute(XNamespace.Xmlns + "ss", ss.NamespaceName))
             For Each sheet In book.Worksheets.Items
                 Dim table As New XElement(ss + "Table")
-                Dim cellsByRow = sheet.Data.OrderBy(Function(p) p.Key).ToLookup(Function(p) CInt(p.Key \ Worksheet.ColumnCount))
+                Dim cellsByRow = sheet.Data.OrderBy(Function(p) p.Key).ToLookup(Function(p) Worksheet.RowOf(p.Key))
                 For Each row In cellsByRow.Select(Function(g) g.Key).Union(sheet.HiddenRows).OrderBy(Function(r) r)
                     Dim rowElement As New XElement(ss + "Row", New XAttribute(ss + "Index", row))
                     If sheet.HiddenRows.Contains(row) Then rowElement.Add(New XAttribute(ss + "Hidden", 1))
                     For Each pair In cellsByRow(row)
-                        Dim cellElement As New XElement(ss + "Cell", New XAttribute(ss + "Index", pair.Key Mod Worksheet.ColumnCount))
+                        Dim cellElement As New XElement(ss + "Cell", New XAttribute(ss + "Index", Worksheet.ColumnOf(pair.Key)))
                         Dim v = pair.Value.Value
                         If TypeOf v Is Double Then
                             cellElement.Add(New XElement(ss + "Data", New XAttribute(ss + "Type", "Number"), CDbl(v).ToString("R", CultureInfo.InvariantCulture)))
