@@ -50,8 +50,8 @@ Module ModIniFile
             ElseIf insertAt >= 0 Then
                 If IsKey(lines(i), Key) Then
                     lines(i) = Key & "=" & Value
-                    insertAt = -2
-                    Exit For
+                    System.IO.File.WriteAllLines(FileName, lines, System.Text.Encoding.Default)
+                    Return
                 End If
                 If lines(i).Trim() <> "" Then insertAt = i + 1
             End If
@@ -60,7 +60,7 @@ Module ModIniFile
             lines.Add("[" & Section & "]")
             insertAt = lines.Count
         End If
-        If insertAt >= 0 Then lines.Insert(insertAt, Key & "=" & Value)
+        lines.Insert(insertAt, Key & "=" & Value)
         System.IO.File.WriteAllLines(FileName, lines, System.Text.Encoding.Default)
     End Sub
 
