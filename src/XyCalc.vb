@@ -114,15 +114,18 @@ Module XyCalc
     End Function
 
     ''' <summary>
-    ''' A written chainage as the continuous one through PlanDL: past break i it gains that break's
-    ''' L2. A chainage beyond Zdzh lies past the break; one in the stretch a long chain repeats
-    ''' (Qdzh to Zdzh) lies before it, unless star (the * prefix, the second pass).
+    ''' A written chainage as the continuous one through PlanDL: past break i it gains the running
+    ''' sum of L up to that break. A chainage beyond the break's end (Qdzh + L) lies past it; one in
+    ''' the stretch a long chain repeats (Qdzh to the end) lies before it, unless star (the * prefix,
+    ''' the second pass). Only Qdzh and L are read, which FunOpenDL and FunSaveDL both set.
     ''' </summary>
     Public Function AddDL(ByVal zh As Double, Optional ByVal star As Boolean = False) As Double
-        Dim add As Double = 0
+        Dim add As Double = 0, sum As Double = 0
         If PlanDL IsNot Nothing Then
             For i = 0 To UBound(PlanDL)
-                If zh > PlanDL(i).Zdzh Or (star And zh >= PlanDL(i).Qdzh And zh <= PlanDL(i).Zdzh) Then add = PlanDL(i).L2
+                sum += PlanDL(i).L
+                Dim zdzh As Double = PlanDL(i).Qdzh + PlanDL(i).L
+                If zh > zdzh Or (star And zh >= PlanDL(i).Qdzh And zh <= zdzh) Then add = sum
             Next
         End If
         Return zh + add

@@ -226,6 +226,7 @@ Public Class JobTests
         Fill("已知数据", "Q4", 1000, "R4", 50, "Q5", 2000, "R5", -30)
         strDLpath = TempFile(".DL")
         Assert.Contains("断链文件保存成功", Save(Ribbon.ButtonSaveDL, strDLpath).Single())
+        Assert.Equal(2120.0, XyCalc.AddDL(2100))
         Assert.Equal(1, FunOpenDL())
         Assert.Equal({1050.0, 1970.0, 20.0}, {PlanDL(0).Zdzh, PlanDL(1).Zdzh, PlanDL(1).L2})
     End Sub
