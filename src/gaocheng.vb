@@ -131,7 +131,7 @@ Module gaocheng
                         Else
                             ' A numeric cell comment gives the number of forced turning points
                             ' taken before this point. Any other comment text counts as one.
-                            strNote = .Range("E" & rownum + 8).Comment.Text
+                            strNote = If(.Range("E" & rownum + 8).Comment, .Range("F" & rownum + 8).Comment).Text
                             If IsNumeric(strNote) Then
                                 Vjsd(mynum).MustZD = Math.Abs(Val(strNote))
                             Else

@@ -86,7 +86,8 @@ Public Class RecordTests
         Dim input = Levelling("1", 10.5, "HIDDEN", 11, "2", 25, "3", 12, "4", 10.2)
         input.Rows("9:9").Hidden = True
         input.Range("E11").AddComment("2")
-        Assert.Equal(1, gaocheng.FunTxsj())
+        input.Range("F12").AddComment("1")
+        Assert.Empty(Answering(Sub() Assert.Equal(1, gaocheng.FunTxsj())))
         Dim table = Rows()
         Assert.DoesNotContain(table, Function(r) CStr(r(0)) = "HIDDEN")
         For Each reading In table.SelectMany(Function(r) r.Skip(1)).Where(Function(v) v IsNot Nothing)
@@ -94,6 +95,7 @@ Public Class RecordTests
         Next
         Dim at3 = table.FindIndex(Function(r) CStr(r(0)) = "3")
         Assert.StartsWith("ZD", CStr(table(at3 - 2)(0)))
+        Assert.StartsWith("ZD", CStr(table(table.FindIndex(Function(r) CStr(r(0)) = "4") - 1)(0)))
         Assert.Equal("BM2", table.Last()(0))
         Dim level = Sheet("水准表")
         Assert.Equal(CDbl(level.Range("F" & 4 + table.Count).Value) * 1000, CDbl(level.Range("H" & 4 + table.Count).Value) + 10100, 6)
