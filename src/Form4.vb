@@ -53,7 +53,7 @@ Public Class Form4
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         ApplySettings()
-        Dim cfgPath As String = xlApp.GetSaveAsFilename("", "内业小宝项目配置文件(*.cfg),*.cfg", , "保存")
+        Dim cfgPath As String = Globals.ThisAddIn.Application.GetSaveAsFilename("", "内业小宝项目配置文件(*.cfg),*.cfg", , "保存")
         If LCase(cfgPath) = "false" Then Exit Sub
         WriteINI("PM", "PmdMin", PmdMin, cfgPath)
         WriteINI("PM", "PmdMax", PmdMax, cfgPath)

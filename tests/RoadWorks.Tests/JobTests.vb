@@ -271,7 +271,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub SettingsApplyAndSaveAsACfgThatLoadsBack()
-        OpenTemplate()
+        Start()
         Dim cfg = TempFile(".cfg")
         Answering(Sub() Ribbon.ButtonSet.PerformClick(),
             CType(Sub(f As Form)
@@ -280,7 +280,11 @@ Public Class JobTests
                       form4.CheckShowMeters.Checked = False
                       form4.ComboHPmode.SelectedIndex = 1
                       Excel.Answers.Enqueue(cfg)
-                      form4.ButtonSave.PerformClick()
+                      Try
+                          form4.ButtonSave.PerformClick()
+                      Catch
+                          form4.Close() ' a failed save leaves the form open; the checks below report it
+                      End Try
                   End Sub, Action(Of Form)))
         Assert.Equal({4.5, 3.0}, {TcMax, CDbl(HPmode)})
         Assert.False(ShowMeters)
