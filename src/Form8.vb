@@ -260,8 +260,8 @@ Public Class Form8
     Private Function CalcXY() As XyCalc.DataXYZW
         Dim ADD As Boolean
         Dim Zh As Double
-        ' Expects non-empty text, because Substring(0, 1) throws on an empty string.
-        If CoBZh.Text.Substring(0, 1) = "*" Then
+        ' Empty text, like any text that is not a number, reads as station 0.
+        If CoBZh.Text.StartsWith("*") Then
             ' Val stops at the first non-numeric character, so "12000/8#盖梁" reads as 12000.
             Zh = Val(Replace(CoBZh.Text, "*", ""))
             ADD = True
@@ -534,6 +534,7 @@ Public Class Form8
             g.DrawString(Chr(StartCode + 3), FontRed, brush, (Point((Lp2 - 1) * 5 + ltp2).X + Point((Lp2 - 1) * 5 + ltp1).X) / 2, (Point((Lp2 - 1) * 5 + ltp2).Y + Point((Lp2 - 1) * 5 + ltp1).Y) / 2)
             g.DrawString(Chr(StartCode + 2), FontRed, brush, (Point((Lp2 - 1) * 5 + ltp1).X + Point((Lp1 - 1) * 5 + ltp2).X) / 2, (Point((Lp2 - 1) * 5 + ltp1).Y + Point((Lp1 - 1) * 5 + ltp2).Y) / 2)
         End If
+        g.Dispose() : brush.Dispose() : FontRed.Dispose() : pen.Dispose()
 
         Return 1
 L0:     Return 0
@@ -706,7 +707,8 @@ L0:     Return 0
             MsgBox("内业小宝结构物数据文件保存成功！" & vbNewLine & SavePath, , "提示")
         End If
         Return 1
-L0:     Return 0
+L0:     MsgBox("内业小宝结构物数据文件保存失败！", , "失败")
+        Return 0
     End Function
 
     Private Sub TSButtionSaveNoadd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSButtionSaveNoadd.Click

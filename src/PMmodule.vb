@@ -32,7 +32,7 @@ Module PMmodule
             
             CZD.Name = Trim(.Range("A6").Value)
             ' This name turns off writing both record sheets.
-            If gaocheng.Qszd.Name = "不计算" Then
+            If CZD.Name = "不计算" Then
                 IsCalcPM = False
             Else
                 IsCalcPM = True
@@ -83,8 +83,8 @@ Module PMmodule
     End Sub
     Public Function FunClacSZ(P1 As PMpoint, P2 As PMpoint) As Integer
 
-        ' Any error returns 0 and leaves the sheets as far as they were written; success returns
-        ' 1.
+        ' Any error is shown and returns 0, leaving the sheets as far as they were written; success
+        ' returns 1.
         On Error GoTo eee
         Dim S, IW As String
 
@@ -195,6 +195,7 @@ Module PMmodule
         Return 1
 
 eee:
+        MsgBox(Err.Description, , "Error")
         Return 0
 
     End Function

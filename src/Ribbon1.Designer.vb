@@ -222,14 +222,14 @@ Partial Class Ribbon1
         '
         'ButtonSaveHP
         '
-        Me.ButtonSaveHP.KeyTip = "D"
+        Me.ButtonSaveHP.KeyTip = "H"
         Me.ButtonSaveHP.Label = "保存横坡超高(&H)"
         Me.ButtonSaveHP.Name = "ButtonSaveHP"
         Me.ButtonSaveHP.ShowImage = True
         '
         'ButtonSaveJK
         '
-        Me.ButtonSaveJK.KeyTip = "D"
+        Me.ButtonSaveJK.KeyTip = "J"
         Me.ButtonSaveJK.Label = "保存宽度加宽(&J)"
         Me.ButtonSaveJK.Name = "ButtonSaveJK"
         Me.ButtonSaveJK.ShowImage = True

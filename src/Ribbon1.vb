@@ -548,6 +548,7 @@ L0:
         xlApp.ScreenUpdating = True
         Exit Sub
 L0:
+        xlApp.ScreenUpdating = True
         MsgBox("1.请检查是否第一个线元要素未提供完整" & Chr(13) & Chr(10) & "2.检查是否有长度等于0或者长度小于0的线元", , "提示")
         Err.Clear()
     End Sub

@@ -95,7 +95,7 @@ Module ZdmModule
         ElseIf jsdzh > ZDMsj.Zdzh Then
             SqxGc = ZDMsj.BpdgcB + (jsdzh - ZDMsj.BpdzhB) * ZDMsj.Hzp
         ElseIf jsdzh >= ZDMsj.Qdzh And jsdzh <= ZDMsj.Zdzh Then
-            SqxGc = ZDMsj.Qdgc + ZDMsj.Qzp * (jsdzh - ZDMsj.Qdzh) + ZDMsj.Zpc * (jsdzh - ZDMsj.Qdzh) * (jsdzh - ZDMsj.Qdzh) / ZDMsj.Rz / 2 / Math.Abs(ZDMsj.Zpc)
+            SqxGc = ZDMsj.Qdgc + ZDMsj.Qzp * (jsdzh - ZDMsj.Qdzh) + Math.Sign(ZDMsj.Zpc) * (jsdzh - ZDMsj.Qdzh) * (jsdzh - ZDMsj.Qdzh) / ZDMsj.Rz / 2
         End If
     End Function
 

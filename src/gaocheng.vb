@@ -170,6 +170,7 @@ Module gaocheng
         Exit Sub
 err1:
         MsgBox(Err.Number, , "Error")
+        IsCalcSZ = False
     End Sub
     Public Function FunMustZD(ByVal ThisView As Double, ByVal thatZ As Double) As ZDdata
         With FunMustZD

@@ -113,6 +113,7 @@ Module modIO
         Exit Sub
 ErrHandler:
         MsgBox("文件保存失败！", MsgBoxStyle.OkOnly, "提示")
+        If xlBook IsNot xlBook0 Then xlBook.Close(False)
         xlBook = xlBook0
         xlApp.DisplayAlerts = True
 
@@ -471,7 +472,7 @@ ErrHandler:
             n = 0
             ' This fills the shared PlanDL array directly, so saving replaces any chain-break data
             ' loaded earlier. Rows are read from 4 down while column Q is filled.
-            ReDim Preserve PlanDL(n)
+            ReDim PlanDL(n)
             Do While Len(.Range("Q" & (n + 4)).Value)
                 ReDim Preserve PlanDL(n)
                 PlanDL(n).Qdzh = Val(.Range("Q" & (n + 4)).Value)
@@ -515,7 +516,7 @@ ErrHandler:
             n = 0
             ' This fills the shared YzKzd array directly, so saving replaces the loaded control
             ' points, including the 不计算 entry added by FunOpenYZD.
-            ReDim Preserve YzKzd(n)
+            ReDim YzKzd(n)
             Do While Len(.Range("A" & (n + 4)).Value)
                 ReDim Preserve YzKzd(n)
                 YzKzd(n).Name = .Range("A" & (n + 4)).Value

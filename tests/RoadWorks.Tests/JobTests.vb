@@ -62,6 +62,11 @@ Public Class JobTests
         Ribbon.ButtonCalcWorks.PerformClick()
         Assert.Null(Sheet("水准表").Range("A5").Value)
         WhosYourDaddy = 0
+        ' The station named 不计算 turns off both record sheets.
+        Fill("数据输入", "A6", "不计算")
+        PMmodule.FunWriteB1()
+        Assert.Null(Sheet("放线记录表").Range("N3").Value)
+        Fill("数据输入", "A6", "K1")
         Assert.Equal(1, gaocheng.FunTxsj())
         PMmodule.FunWriteB1()
         Dim level = Sheet("水准表")
@@ -71,6 +76,12 @@ Public Class JobTests
         Assert.Equal("S = 141.421  米", Sheet("放线记录表").Range("N3").Value)
         Assert.Equal("ɑ = 45°00′00.00″", Sheet("放线记录表").Range("N4").Value)
         Assert.Equal(1022.0, Sheet("平面位置检测表").Range("C20").Value)
+        ' An error while the input is read leaves 水准表 unwritten and the run reports failure.
+        OpenTemplate()
+        Fill("数据输入", "E5", "BM1", "E6", 10, "F5", "BM2", "F6", 10.2, "A8", "1", "E8", 10.5)
+        Sheet("数据输入").Range("E8").AddComment("9999999999")
+        Assert.Single(Answering(Sub() Assert.Equal(0, gaocheng.FunTxsj())))
+        Assert.Null(Sheet("水准表").Range("A5").Value)
     End Sub
 
     <Fact>
@@ -95,7 +106,11 @@ Public Class JobTests
                       If x IsNot Nothing Then form8.TextX.Text = x : form8.TextY.Text = "2000" : form8.TextW.Text = "0"
                       If code IsNot Nothing Then form8.CoBZh.Text = code
                       form8.TextD1.Text = "-5" : form8.TextD2.Text = "5" : form8.TextD3.Text = "-3" : form8.TextD4.Text = "3"
-                      form8.ButtonCalc.PerformClick()
+                      Try
+                          form8.ButtonCalc.PerformClick()
+                      Catch
+                          form8.Hide() ' a failed calculation leaves the form open; the checks report it
+                      End Try
                   End Sub, Action(Of Form)))
     End Function
 
@@ -111,6 +126,9 @@ Public Class JobTests
         CalcStructure(Nothing, "50")
         Assert.Equal("K0+050.000", Sheet("数据输入").Range("B2").Value)
         Assert.Equal(1035.355, CDbl(Sheet("数据输入").Range("C12").Value), 3)
+        ' An empty station reads as 0, as any text that is not a number does.
+        CalcStructure(Nothing, "")
+        Assert.Equal(1000.0, CDbl(Sheet("数据输入").Range("C12").Value), 3)
     End Sub
 
     <Fact>
@@ -148,6 +166,10 @@ Public Class JobTests
         Assert.Equal(90.0, CDbl(s.Range("H6").Value), 6)
         Assert.Equal(200.0, CDbl(s.Range("I6").Value), 3)
         Assert.Equal(100.0, CDbl(s.Range("J6").Value), 3)
+        ' An azimuth too large to convert: the message, and Excel's display is turned back on.
+        Fill("已知数据", "H4", "1E+30")
+        Assert.Single(Answering(Sub() Ribbon.ButtonCalcPqxKey.PerformClick()))
+        Assert.True(Excel.ScreenUpdating)
     End Sub
 
     <Fact>
@@ -195,6 +217,9 @@ Public Class JobTests
         Assert.Equal(1, FunOpenYZD())
         Assert.Equal({"K1", "BM1", "不计算"}, YzKzd.Select(Function(p) p.Name).ToArray())
         Assert.Equal({"K1", "不计算"}, YzPmd.Select(Function(p) p.Name).ToArray())
+        Fill("已知数据", "A4:D5", Nothing)
+        Save(Ribbon.ButtonSaveDxd, strDxdPath)
+        Assert.DoesNotContain("K1", IO.File.ReadAllText(strDxdPath))
     End Sub
 
     <Fact>
@@ -229,6 +254,10 @@ Public Class JobTests
         Assert.Equal(2120.0, XyCalc.AddDL(2100))
         Assert.Equal(1, FunOpenDL())
         Assert.Equal({1050.0, 1970.0, 20.0}, {PlanDL(0).Zdzh, PlanDL(1).Zdzh, PlanDL(1).L2})
+        ' With the rows emptied after a load, no loaded break is written again.
+        Fill("已知数据", "Q4:R5", Nothing)
+        Save(Ribbon.ButtonSaveDL, strDLpath)
+        Assert.DoesNotContain("1000,50", IO.File.ReadAllText(strDLpath))
     End Sub
 
     <Fact>
