@@ -233,7 +233,7 @@ eee:
         Else
             ' Bearing from +X toward +Y in the range 0 to 360; e.g. dX = dY = 1 gives 180 − 90 −
             ' 45 = 45, and dX = 0, dY < 0 gives 270.
-            FunCalcW = 180 - 90 * Math.Sign(PointB.Y - PointA.Y) - Math.Atan((PointB.X - PointA.X) / (PointB.Y - PointA.Y)) * 180 / 3.14159265358979
+            FunCalcW = 180 - 90 * Math.Sign(PointB.Y - PointA.Y) - Math.Atan((PointB.X - PointA.X) / (PointB.Y - PointA.Y)) * 180 / Math.PI
         End If
     End Function
     Public Function FunCalcWstring(W As Double) As String

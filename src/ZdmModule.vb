@@ -212,9 +212,9 @@ err_:
             .Range("I7").Value = "设计宽度"
         End With
         xlSheet.Activate()
-        Return &H1
+        Return 1
 err_:
         ' Rows written before the error stay on the sheet.
-        Return &H0
+        Return 0
     End Function
 End Module
