@@ -90,9 +90,9 @@ Module modIO
                     ' user cancels or chooses a name that is saved.
                     If MsgBox(sFileName & vbCrLf & "文件已经存在，要替换它吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, "确认保存") = MsgBoxResult.Yes Then
                         ' Alerts are turned off so SaveAs does not ask about overwriting a second
-                        ' time. 51 is the Excel constant for the .xlsx workbook format.
+                        ' time.
                         xlApp.DisplayAlerts = False
-                        xlBook.SaveAs(sFileName, 51)
+                        xlBook.SaveAs(sFileName, XlFileFormat.xlOpenXMLWorkbook)
                         xlBook.Close(False)
                         xlBook = xlBook0
                         xlApp.DisplayAlerts = True
@@ -100,7 +100,7 @@ Module modIO
                     End If
                 Else
                     xlApp.DisplayAlerts = False
-                    xlBook.SaveAs(sFileName, 51)
+                    xlBook.SaveAs(sFileName, XlFileFormat.xlOpenXMLWorkbook)
                     xlBook.Close(False)
                     xlBook = xlBook0
                     xlApp.DisplayAlerts = True

@@ -18,6 +18,10 @@ Namespace Microsoft.Office.Interop.Excel
         xlUp = -4162
     End Enum
 
+    Public Enum XlFileFormat
+        xlOpenXMLWorkbook = 51
+    End Enum
+
     Public Class Application
         Public ReadOnly Property Workbooks As New Workbooks(Me)
         Public ReadOnly Property WorksheetFunction As New WorksheetFunction
