@@ -21,7 +21,7 @@ Public Class Form8
 
 #Region "有线路计算"
     Private Sub ButtonCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCalc.Click
-        Dim XYZW, xy As XyCalc.DataXYZW
+        Dim XYZW As XyCalc.DataXYZW
         Dim iPt As Integer
         Dim PtXY(8) As XyCalc.DataXYZW
         Dim i, xltou As Integer
@@ -285,8 +285,7 @@ Public Class Form8
         End If
     End Sub
     Private Sub CoBZh_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CoBZh.SelectedIndexChanged
-        Dim selSub As Object = CoBZh.Items(CoBZh.SelectedIndex)
-        Dim selSubName As String = selSub
+        Dim selSubName As String = CoBZh.Items(CoBZh.SelectedIndex)
         If selSubName = "清除数据" Then
             TextA.Text = ""
             TextB.Text = ""

@@ -37,7 +37,6 @@ L0:
     ''' One instance is reused, so selections persist between openings.
     ''' </summary>
     Dim FormChoiceSave As Form1 = New Form1
-    Private e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs
 
     Private Sub Ribbon1_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles MyBase.Load
         Call gaocheng.FunCjcs()

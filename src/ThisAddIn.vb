@@ -1,5 +1,4 @@
 Imports Excel = Microsoft.Office.Interop.Excel
-Imports Excel_vb = Microsoft.Office.Interop.Excel
 Partial Public Class ThisAddIn
 
     ''' <summary>

@@ -10,7 +10,6 @@ Module caclHp
     Private Function CalcInsertValue(zh As Double, Wc As DataHpJk, ByVal LorR As Long, Optional ByVal model As Long = 1) As Double
         ' Wc is passed by value, so the length stored in Wc.L never reaches the caller's table.
         ' Returns 0 for any model other than 1, 3, 4 or 5.
-        Dim gao As Double
         Dim bai As Double
         '起止里程有效性
         If zh < Wc.ZhA Or zh > Wc.ZhB Then

@@ -142,8 +142,7 @@ ErrHandler:
         ' ReadAllText detects the byte order mark, so UTF-16 files from UnicodeFileWrite are read
         ' correctly despite Encoding.Default. On failure it returns "", which then fails every
         ' header check.
-        Dim text = System.IO.File.ReadAllText(sFileName, System.Text.Encoding.Default)
-        UnicodeFileRead = text
+        UnicodeFileRead = System.IO.File.ReadAllText(sFileName, System.Text.Encoding.Default)
         Exit Function
 ErrHandler:
         UnicodeFileRead = ""
