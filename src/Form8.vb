@@ -347,9 +347,9 @@ Public Class Form8
 
 #Region "结构物矩形图"
     Function DrawStructureRect(ByVal D1 As Double, ByVal D2 As Double, ByVal D3 As Double, ByVal D4 As Double, ByVal PN As Integer, ByVal Model As Integer)
-        ' Any runtime error jumps to L0 and returns 0 instead of raising. TextD1_TextChanged
-        ' ignores the result.
-        On Error GoTo L0
+        ' Any runtime error jumps to ErrHandler and returns 0 instead of raising.
+        ' TextD1_TextChanged ignores the result.
+        On Error GoTo ErrHandler
         ' Index 0 is unused. Entry (a - 1) * 5 + b is column a at step b, each step 10 right and
         ' 15 up, so a ranking is placed on the grid rather than drawn to scale.
         Dim Point(25) As Point
@@ -536,7 +536,7 @@ Public Class Form8
         g.Dispose() : brush.Dispose() : FontRed.Dispose() : pen.Dispose()
 
         Return 1
-L0:     Return 0
+ErrHandler: Return 0
     End Function
 
     Function SubLineToPoint(ByVal lineA As Integer, ByVal lineB As Integer) As Integer
@@ -633,7 +633,7 @@ L0:     Return 0
 
 #Region "保存数据"
     Function FunSaveSubData(ByVal IsAdd As Boolean) As Integer
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         Dim SavePath As String
         Dim SubName As String
         Dim PmxyzwSave As XyCalc.DataXYZW
@@ -706,7 +706,7 @@ L0:     Return 0
             MsgBox("内业小宝结构物数据文件保存成功！" & vbNewLine & SavePath, , "提示")
         End If
         Return 1
-L0:     MsgBox("内业小宝结构物数据文件保存失败！", , "失败")
+ErrHandler: MsgBox("内业小宝结构物数据文件保存失败！", , "失败")
         Return 0
     End Function
 

@@ -85,7 +85,7 @@ Module PMmodule
 
         ' Any error is shown and returns 0, leaving the sheets as far as they were written; success
         ' returns 1.
-        On Error GoTo eee
+        On Error GoTo ErrHandler
         Dim S, IW As String
 
         IW = FunCalcWstring(FunCalcW(P1, P2))
@@ -194,7 +194,7 @@ Module PMmodule
         End With
         Return 1
 
-eee:
+ErrHandler:
         MsgBox(Err.Description, , "Error")
         Return 0
 

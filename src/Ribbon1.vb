@@ -17,7 +17,7 @@ Public Class Ribbon1
     ''' <param name="H">下拉框提示名称</param>
     Public Function AddItem(ByVal e As RibbonDropDown, ByVal strText As String, ByVal IsPmd As Double, ByVal H As Double) As Integer
         ' Any failure returns 0 instead of raising an error.
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         Dim item As RibbonDropDownItem = Me.Factory.CreateRibbonDropDownItem
         item.Label = strText
         item.ScreenTip = "H=" & H.ToString
@@ -29,7 +29,7 @@ Public Class Ribbon1
 
         e.Items.Add(item)
         Return 1
-L0:
+ErrHandler:
         Return 0
     End Function
 
@@ -258,7 +258,7 @@ L0:
     End Function
 
     Public Function ClearAddDxd() As Integer
-        On Error GoTo L0
+        On Error GoTo ErrHandler
 
         Me.QGps.Items.Clear()
         Me.HGps.Items.Clear()
@@ -297,7 +297,7 @@ L0:
         End If
         Return 1
 
-L0:
+ErrHandler:
 
         Return 0
     End Function
@@ -360,7 +360,7 @@ L0:
     ''' error returns 0.
     ''' </summary>
     Public Function funSetKzd(ByVal postion As Integer) As Integer
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         xlSheet = xlBook.Worksheets("数据输入")
         With xlSheet
             If postion = 3 Then
@@ -384,7 +384,7 @@ L0:
         End With
 
         Return 1
-L0:
+ErrHandler:
         Return 0
     End Function
 
@@ -432,7 +432,7 @@ L0:
 
     Private Sub CkeckNewVer(Optional ByVal entry As Long = 0)
         ' A failure in the download or in the parsing silently ends the check with no message.
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         Dim strHtml As String
         ' entry 0 is the automatic check started when a template opens. Any other value comes from
         ' the Help menu and also reports when the version is already the latest.
@@ -463,7 +463,7 @@ L0:
             If entry <> 0 Then MsgBox("当前版本已经是最新版本！", , "新更新提示")
         End If
         Exit Sub
-L0:
+ErrHandler:
 
     End Sub
 
@@ -483,7 +483,7 @@ L0:
 
     Private Sub ButtonCalcPqxKey_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles ButtonCalcPqxKey.Click
         Dim pmxy() As DataLinePer
-        On Error GoTo L0
+        On Error GoTo ErrHandler
         xlApp.ScreenUpdating = False
         xlSheet = xlBook.Worksheets("已知数据")
         With xlSheet
@@ -546,7 +546,7 @@ L0:
         End With
         xlApp.ScreenUpdating = True
         Exit Sub
-L0:
+ErrHandler:
         xlApp.ScreenUpdating = True
         MsgBox("1.请检查是否第一个线元要素未提供完整" & Chr(13) & Chr(10) & "2.检查是否有长度等于0或者长度小于0的线元", , "提示")
         Err.Clear()
